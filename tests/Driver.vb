@@ -67,4 +67,21 @@ Public Module Driver
     End Try
     Return captured.ToString()
   End Function
+
+  ''' <summary>Closes the message box with this caption that the action opens, and gives its text.</summary>
+  Public Function MessageBoxText(caption As String, open As Action) As String
+    Dim text As String = Nothing
+    Dim closer As New Timer With {.Interval = 200}
+    AddHandler closer.Tick, Sub()
+                              Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Text = caption)
+                              If box Is Nothing Then Return
+                              closer.Stop()
+                              text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
+                              box.Close()
+                            End Sub
+    closer.Start()
+    open()
+    closer.Dispose()
+    Return text
+  End Function
 End Module
