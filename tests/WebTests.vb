@@ -23,7 +23,7 @@ Public Class WebTests
   End Function
 
   <Fact>
-  Public Sub AScanByCallShowsTheRadioIdRecordAndAlertsOncePerNewTime()
+  Public Sub AScanByCallShowsTheRadioIdRecordAndAlertsOncePerNewTimeOrNewSearch()
     Using form = OpenForm()
       form.rbLogFile.Checked = True
       form.txtLogFile.Text = "scan.log"
@@ -37,6 +37,9 @@ Public Class WebTests
       Hear("5,MMDVM,2026-12-15 09:10:00,1.2,505002,VK3RMM,5051234,WELNEVEL,Alex,1,505,0.0,-80,61005")
       Tick(form.tmrScan)
       Assert.Equal(2, IO.File.ReadAllLines("scan.log").Length)
+      form.txtDMRCall.Text = "welnevel"
+      Tick(form.tmrScan)
+      Assert.Equal(3, IO.File.ReadAllLines("scan.log").Length)
       Assert.True(form.tmrScan.Enabled)
     End Using
   End Sub
