@@ -81,11 +81,11 @@ Module Server
   Private Function Records(dataFile As String, key As String, value As String) As String
     Dim lines = File.ReadAllLines(Path.Combine(DataFolder, dataFile))
     Dim keys = lines(0).Split(","c)
-    Dim found = From line In lines.Skip(1)
-                Let fields = line.Split(","c)
-                Where String.Equals(fields(Array.IndexOf(keys, key)), value, StringComparison.OrdinalIgnoreCase)
-                Select "{" & String.Join(",", keys.Select(Function(k, i) """" & k & """:""" & fields(i) & """")) & "}"
-    Return "{""count"":" & found.Count() & ",""results"":[" & String.Join(",", found) & "]}"
+    Dim found = (From line In lines.Skip(1)
+                 Let fields = line.Split(","c)
+                 Where String.Equals(fields(Array.IndexOf(keys, key)), value, StringComparison.OrdinalIgnoreCase)
+                 Select "{" & String.Join(",", keys.Select(Function(k, i) """" & k & """:""" & fields(i) & """")) & "}").ToArray()
+    Return "{""count"":" & found.Length & ",""results"":[" & String.Join(",", found) & "]}"
   End Function
 
   Private Sub Send(stream As Stream, status As String, type As String, body As String)
