@@ -71,17 +71,24 @@ Public Module Driver
   ''' <summary>Closes the message box with this caption that the action opens, and gives its text.</summary>
   Public Function MessageBoxText(caption As String, open As Action) As String
     Dim text As String = Nothing
-    Dim closer As New Timer With {.Interval = 200}
-    AddHandler closer.Tick, Sub()
-                              Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Text = caption)
-                              If box Is Nothing Then Return
-                              closer.Stop()
-                              text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
-                              box.Close()
-                            End Sub
-    closer.Start()
-    open()
-    closer.Dispose()
+    Answer(caption, Sub(box)
+                      text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
+                      box.Close()
+                    End Sub, open)
     Return text
   End Function
+
+  ''' <summary>Runs the action and answers the window with this caption that it opens, as the user would.</summary>
+  Public Sub Answer(caption As String, user As Action(Of Form), open As Action)
+    Dim answerer As New Timer With {.Interval = 200}
+    AddHandler answerer.Tick, Sub()
+                                Dim window = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Text = caption)
+                                If window Is Nothing Then Return
+                                answerer.Stop()
+                                user(window)
+                              End Sub
+    answerer.Start()
+    open()
+    answerer.Dispose()
+  End Sub
 End Module

@@ -96,6 +96,17 @@ Public Class FormTests
   End Sub
 
   <Fact>
+  Public Sub TheLogsBrowseButtonPutsTheFileNamedInTheDialogInTheLogBox()
+    Using form = OpenForm()
+      Answer("Select a file", Sub(dialog)
+                                dialog.ActiveControl.Text = "picked.log"
+                                dialog.AcceptButton.PerformClick()
+                              End Sub, AddressOf form.btnBrowseLog.PerformClick)
+      Assert.Equal(IO.Path.GetFullPath("picked.log"), form.txtLogFile.Text)
+    End Using
+  End Sub
+
+  <Fact>
   Public Sub ClearEmptiesTheActivityGrid()
     Using form = OpenForm()
       CType(form.dgvMonitor.DataSource, DataTable).Rows.Add("2026-12-15 10:00:00", "VK2XYZ")
