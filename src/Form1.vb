@@ -13,7 +13,7 @@ Public Class Form1
 
   Private initializing As Boolean = True
 
-  Private ReadOnly RadioID_API_URI As String = "https://www.radioid.net/api/dmr/"             ' ?id=0000000
+  Private ReadOnly RadioID_API_URI As String = "https://www.radioid.net/api/dmr/"             ' user/?id=0000000
 
   Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
     Try
@@ -792,7 +792,7 @@ Public Class Form1
   Private Sub AppendContactsData(DmrId As String)
     Try
       Using client As New WebClient()
-        Dim HtmlString As String = client.DownloadString(RadioID_API_URI & "?id=" & DmrId)
+        Dim HtmlString As String = client.DownloadString(RadioID_API_URI & "user/?id=" & DmrId)
         Dim Result1 As String() = Split(FormatJSON(HtmlString), vbCrLf)
         Dim firstname As String = ""
         Dim callsign As String = ""

@@ -57,7 +57,7 @@ Module Server
     Select Case target.GetLeftPart(UriPartial.Path)
       Case "http://rpt.vkdmr.com/ipsc/_monitor.html"
         Send(stream, "200 OK", "text/html", MonitorPage())
-      Case "https://www.radioid.net/api/dmr/user/", "https://www.radioid.net/api/dmr/"
+      Case "https://www.radioid.net/api/dmr/user/"
         Send(stream, "200 OK", "application/json", Records("users.csv", query(0), query.Last()))
       Case "https://www.radioid.net/api/dmr/repeater/"
         Send(stream, "200 OK", "application/json", Records("repeaters.csv", query(0), query.Last()))
