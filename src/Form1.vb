@@ -14,6 +14,7 @@ Public Class Form1
   Private initializing As Boolean = True
 
   Private ReadOnly RadioID_API_URI As String = "https://www.radioid.net/api/dmr/"             ' user/?id=0000000
+  Private ReadOnly BoldCallsignFont As New Font("Tahoma", 9, FontStyle.Bold)
 
   Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
     Try
@@ -571,9 +572,10 @@ Public Class Form1
       ' width keeps all 5 pixels inside the client area.
       Dim w As Single = 5 'width of border
       ' Create pen.
-      Dim p As New Pen(ColorTranslator.FromWin32(BorderColour), w)
-      ' Draw rectangle to screen.
-      e.Graphics.DrawRectangle(p, w / 2, w / 2, sender.ClientRectangle.Width - w, sender.ClientRectangle.Height - w)
+      Using p As New Pen(ColorTranslator.FromWin32(BorderColour), w)
+        ' Draw rectangle to screen.
+        e.Graphics.DrawRectangle(p, w / 2, w / 2, sender.ClientRectangle.Width - w, sender.ClientRectangle.Height - w)
+      End Using
     Catch ex As Exception
     End Try
 
@@ -975,7 +977,7 @@ Public Class Form1
         ' One fixed callsign is always shown bold blue, whatever the search.
         If dgvMonitor.Rows(e.RowIndex).Cells("Callsign").Value = "WELNEVEL" Then
           dgvMonitor("Callsign", e.RowIndex).Style.ForeColor = Color.Blue
-          dgvMonitor("Callsign", e.RowIndex).Style.Font = New Font("Tahoma", 9, FontStyle.Bold)
+          dgvMonitor("Callsign", e.RowIndex).Style.Font = BoldCallsignFont
         Else
 
           Dim SearchText As String
