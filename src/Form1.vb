@@ -503,11 +503,11 @@ Public Class Form1
   ''' Changing any search text resets the last-seen state, so the next match for the new target
   ''' alerts.
   ''' </summary>
-  Private Sub SeacrhTextChanged(sender As Object, e As EventArgs) Handles txtRPTRID.TextChanged, txtDMRCall.TextChanged, txtDMRID.TextChanged, txtRPTRCall.TextChanged, txtTalkGroup.TextChanged
+  Private Sub SearchTextChanged(sender As Object, e As EventArgs) Handles txtRPTRID.TextChanged, txtDMRCall.TextChanged, txtDMRID.TextChanged, txtRPTRCall.TextChanged, txtTalkGroup.TextChanged
     InitLastSeen()
   End Sub
 
-  Private Sub BtnbtnWhoIs_Click(sender As Object, e As EventArgs) Handles btnWhoIs.Click
+  Private Sub BtnWhoIs_Click(sender As Object, e As EventArgs) Handles btnWhoIs.Click
     Try
       Using client As New WebClient()
         Dim s1 As String
@@ -813,9 +813,9 @@ Public Class Form1
         ' scan.
         If callsign.Length > 0 Then
 
-          Dim ContantName As String = callsign & " " & firstname
+          Dim ContactName As String = callsign & " " & firstname
           'Contact Name,Call Type,Call ID,Call Receive Tone
-          My.Computer.FileSystem.WriteAllText(ContactsFilename, ContantName & ",2," & DmrId & ",0" & vbCrLf, True)
+          My.Computer.FileSystem.WriteAllText(ContactsFilename, ContactName & ",2," & DmrId & ",0" & vbCrLf, True)
 
           'Update DtContacts
           Dim DR As DataRow
@@ -897,15 +897,15 @@ Public Class Form1
               If FirstRowIsHeadings Then
                 DataColName = currentRow(x)
               Else
-                DataColName = "Columun_" & x.ToString
+                DataColName = "Column_" & x.ToString
               End If
               DtContacts.Columns.Add(DataColName, GetType(String))
             Next
 
             ' Padding runs up to MinimumColumnCount inclusive: 4 headings with a minimum of 6 add
-            ' Columun_4 to Columun_6. With 0, as passed here, nothing is added.
+            ' Column_4 to Column_6. With 0, as passed here, nothing is added.
             For x As Integer = currentRow.Length To MinimumColumnCount
-              DataColName = "Columun_" & x.ToString
+              DataColName = "Column_" & x.ToString
               DtContacts.Columns.Add(DataColName, GetType(String))
             Next
 
