@@ -147,15 +147,12 @@ Public Class Form1
   End Function
 
   Private Function GetAppVersion() As String
-    Dim s As String
     Try
       Dim v As Version = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version
       Return v.Major.ToString + "." + v.Minor.ToString + "." + v.Build.ToString
     Catch ex As Exception
-      s = "1.0.0.0"
+      Return "1.0.0.0"
     End Try
-    ' Reached only when reading the version fails.
-    Return s
   End Function
 
 
@@ -449,9 +446,7 @@ Public Class Form1
   ''' </summary>
   Private Function GetLocalTimeFromUTC(UTCDateTime As DateTime) As Date
     Try
-      Dim dateString As String = UTCDateTime.ToString
-      Dim t As DateTime = DateTime.Parse(dateString)
-      Return t.ToLocalTime
+      Return DateTime.Parse(UTCDateTime.ToString).ToLocalTime
     Catch ex As Exception
       Return UTCDateTime
     End Try
@@ -462,8 +457,7 @@ Public Class Form1
       Dim SoundFilename As String = txtSound.Text
 
       If IO.File.Exists(SoundFilename) Then
-        Dim result As IO.FileInfo = New IO.FileInfo(SoundFilename)
-        Dim ext As String = result.Extension.ToUpper
+        Dim ext As String = New IO.FileInfo(SoundFilename).Extension.ToUpper
 
         ' WAV files play through My.Computer.Audio and MP3 files through Windows Media Player. Any
         ' other extension just beeps.
